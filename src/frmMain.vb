@@ -1,0 +1,464 @@
+Imports System.IO
+Imports System.Net
+Public Class frmMain
+
+    '// ---------------------------------------------------------------
+    '#        &   Публичные переменные, затрагиваемые функциями
+    Public sep As String = ":::"
+    Public showf As Boolean
+    Public stopdflag As Boolean = False
+
+    ''' <summary>
+    ''' Поток для загрузки файлов
+    ''' </summary>
+    Dim trd As Threading.Thread
+    ''' <summary>
+    ''' Written by the download thread and read by AccessControl on the UI thread.
+    ''' </summary>
+    Public dpr, dprmax As Integer
+    Public curfile As String
+    '-----------------------------------------------------------------
+
+
+    '// ---------------------------------------------------------------
+    '#        &   Создание формы, запуск информации
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        '$ Задание переменной видимости формы
+        showf = True
+        lblHeader.Text = "Вход"
+
+        '$ переменные
+        loadSettings()
+        loadRegSettings()
+
+    End Sub
+
+    Private Sub cmdEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEnter.Click
+
+        If chkSave.Checked = True Then
+            SaveSettings("email", txtEmail.Text)
+        Else
+            ' Storing an empty string clears any email saved earlier.
+            SaveSettings("email", "")
+        End If
+
+        '$ Авторизация
+        Authorize(txtEmail.Text, txtPass.Text)
+
+    End Sub
+
+    '-----------------------------------------------------------
+
+    Private Sub cmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
+        Me.lblShow.Text = "Идёт поиск. Найдено файлов: 0"
+        ' Lets the label repaint before Search blocks the UI thread.
+        Application.DoEvents()
+
+        stopflag = False
+        listSearch.Items.Clear()
+        cmdSearch.Enabled = False
+
+        Search(txtSearch.Text)
+
+        cmdSearch.Enabled = True
+
+        lblShow.Text = "Поиск закончен. Найдено файлов: " & listSearch.Items.Count
+    End Sub
+
+    Public Sub Extract(ByVal src As String, ByVal perf As String, ByVal title As String)
+        '// ---------------------------------------------------------------
+        '#        # Добавляет в список очередь на загрузку по найденным данным.
+        '/                  Удаляет лишние символы
+        On Error Resume Next
+        Dim str, checkstr As String
+        Dim flag As Boolean = True
+
+        checkstr = nonUnicode(StringFunctions.RemoveHTMLTags(perf)) & " - " & nonUnicode(StringFunctions.RemoveHTMLTags(title))
+
+        '$ Проверяем стоит ли галочка на чек боксе "исключать дубликаты"
+        If frmSettings.chbDuplicate.CheckState = CheckState.Checked And listSearch.Items.Count > 0 Then
+            '$ Цикл перебирает файлы на наличие идентичной записи
+            For i As Integer = 0 To listSearch.Items.Count - 1
+                ' Duplicates are compared without regard to case, against the text already shown
+                ' in the results.
+                If listSearch.Items.Item(i).ToString.ToLower = checkstr.ToLower Then
+                    flag = False
+                    Exit For
+                End If
+            Next
+        End If
+
+        If frmSettings.chbInclude.CheckState = CheckState.Checked Then
+            ' InStr returns 0 when curKey is absent, so only results containing the search key are
+            ' kept.
+            If InStr(checkstr.ToLower, curKey.ToLower) = 0 Then
+                flag = False
+            End If
+        End If
+
+        If flag Then
+            listSearch.Items.Add(New songs(nonUnicode(StringFunctions.RemoveHTMLTags(perf)) & " - " & nonUnicode(StringFunctions.RemoveHTMLTags(title)), src))
+        End If
+
+        lblShow.Text = "Идёт поиск. Найдено файлов: " & listSearch.Items.Count
+    End Sub
+
+    Public Function nonUnicode(ByVal str As String) As String
+        '$// ---------------------------------------------------------------
+        '#        #   Преобразовывает  UnicodeCharacters в String
+        '/                  &#0398; -> 0398
+        '$ Ищем знак "&"
+        If InStr(str, "&") > 0 And InStr(str, ";") > 0 Then
+            '$ Отрезаем лишнее
+            str = Mid(str, InStr(str, "&") + 2)
+            str = Mid(str, 1, InStr(str, ";") - 1)
+        End If
+
+        Return str
+    End Function
+    '-----------------------------------------------------------
+    Private Sub cmdStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStop.Click
+        stopflag = True
+        cmdSearch.Enabled = True
+    End Sub
+
+    Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
+        On Error Resume Next
+        listDown.Items.Add(listSearch.SelectedItem)
+    End Sub
+
+    Private Sub cmdRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemove.Click
+        listDown.Items.Remove(listDown.SelectedItem)
+    End Sub
+
+    Private Sub cmdStopp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStopp.Click
+
+        stopdflag = True
+
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        ' Reset before starting, or an earlier stop would end the new download at once.
+        stopdflag = False
+        trd = New Threading.Thread(AddressOf threadTask)
+        ' A background thread does not keep the process alive after Application.Exit.
+        trd.IsBackground = True
+        trd.Start()
+        ' The download thread always takes and removes item 0. Moving items during a download
+        ' would change which song gets removed, so reordering stays off until dpr returns to 0.
+        cmdUp.Enabled = False
+        cmdDown.Enabled = False
+    End Sub
+
+    Public Sub threadTask()
+        Do While listDown.Items.Count > 0
+            Dim song2 As songs = listDown.Items(0)
+
+            Dim len As Integer
+            Dim read As Integer
+            Dim total As Integer
+            Dim str As String = ""
+
+            str = MakeLink(song2.GetVal)
+            curfile = song2.ToString
+            Dim tread As System.IO.Stream
+
+            Dim uri As HttpWebRequest = WebRequest.Create(str)
+
+            Dim uresp As HttpWebResponse = uri.GetResponse
+
+            tread = uresp.GetResponseStream
+            dprmax = uresp.ContentLength
+            ' The whole file is held in this buffer before anything is written. Reading stops when
+            ' the stream ends or the buffer is full, so at most b.Length bytes are saved.
+            Dim b(15000000) As Byte
+
+            len = b.Length
+            total = 0
+
+            While len > 0
+                ' Cancelling leaves the current song at the head of the queue, so the next start
+                ' downloads it again from the beginning.
+                If stopdflag = True Then
+                    dpr = 0
+                    curfile = "Загрузка отменена"
+                    AccessControl()
+                    Exit Sub
+                End If
+                Dim n As Integer = tread.Read(b, total, len)
+                If n = 0 Then
+                    Exit While
+                End If
+                total += n
+                len -= n
+                dpr = total
+                AccessControl()
+            End While
+
+            Dim fnam As String = song2.ToString
+
+            fnam = Replace(fnam, "/", "")
+            fnam = Replace(fnam, "\", "")
+            fnam = Replace(fnam, "|", "")
+            fnam = Replace(fnam, "<", "")
+            fnam = Replace(fnam, ">", "")
+            fnam = Replace(fnam, ":", "")
+            fnam = Replace(fnam, "*", "")
+            fnam = Replace(fnam, "?", "")
+            fnam = Replace(fnam, Chr(34), "")
+
+            Dim write As New FileStream(downloadPath & "\" & fnam & ".mp3", FileMode.OpenOrCreate, FileAccess.Write)
+
+            write.Write(b, 0, total)
+            tread.Close()
+            write.Close()
+
+            ' The finished song is always item 0, since the loop always takes item 0. Only then is
+            ' it removed, so a song that failed stays queued.
+            If listDown.Items.Count > 0 Then AccessControl2()
+
+
+        Loop
+        curfile = "Всё загружено."
+        dpr = 0
+        AccessControl()
+    End Sub
+
+    Private Function MakeLink(ByVal str As String) As String
+        Dim strr(5) As String
+        strr = Split(str, ",")
+        strr(3) = Replace(strr(3), "'", "")
+
+        Return "http://cs" & strr(1) & ".vkontakte.ru/u" & strr(2) & "/audio/" & strr(3) & ".mp3"
+    End Function
+
+    Private Sub AccessControl()
+        If Me.InvokeRequired Then
+            Dim x As New MethodInvoker(AddressOf AccessControl)
+            Me.Invoke(x)
+        Else
+
+            dbar.Maximum = dprmax
+            dbar.Value = dpr
+
+            lblCur.Text = "Загружается: " & curfile
+            ' dpr = 0 means finished or cancelled. Only then are the reorder buttons enabled
+            ' again.
+            If dpr > 0 Then
+                ' Percent of bytes read. Example: dprmax = 4000000 and dpr = 1000000 give 25%.
+                tray.Text = curfile & " - " & Math.Round(100 / dprmax * dpr) & "%"
+            Else
+                tray.Text = "Всё загружено"
+                cmdUp.Enabled = True
+                cmdDown.Enabled = True
+            End If
+        End If
+    End Sub
+
+    Private Sub AccessControl2()
+        If Me.InvokeRequired Then
+            Dim x As New MethodInvoker(AddressOf AccessControl2)
+            Me.Invoke(x)
+        Else
+            ' Runs on the UI thread through Invoke, so the list changes only on that thread.
+            listDown.Items.Remove(listDown.Items(0))
+
+            ' Balloons appear only while the form is hidden and the popup option is unchecked.
+            If Me.Visible = False And frmSettings.chbPopup.CheckState = CheckState.Unchecked Then
+                tray.BalloonTipTitle = "Файл загружен"
+                tray.BalloonTipText = curfile
+                tray.ShowBalloonTip(100)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub cmdClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClear.Click
+        listDown.Items.Clear()
+    End Sub
+
+    Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
+        If fbDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+            txtPath.Text = fbDialog.SelectedPath
+            SaveSettings("path", txtPath.Text)
+        End If
+    End Sub
+
+    Private Sub showHide()
+        If showf = True Then
+            Me.Hide()
+            showf = False
+        ElseIf showf = False Then
+            Me.Show()
+            ' The form was hidden while minimized. Without Normal it would be shown still
+            ' minimized.
+            Me.WindowState = FormWindowState.Normal
+            showf = True
+        End If
+    End Sub
+
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+        '$// ---------------------------------------------------------------
+        '#        #   Скрытие формы
+        '/                  Скрывает форму при сворачивании проги
+        If Me.WindowState = FormWindowState.Minimized Then
+            ' Minimizing sends the form to the tray. showf must follow every hide and show, or
+            ' showHide flips the wrong way.
+            Me.Hide()
+            showf = False
+        End If
+
+    End Sub
+
+    Private Sub tray_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tray.MouseClick
+        '$// ---------------------------------------------------------------
+        '#        $   Вызов контекстного меню и разворачивание из трея
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            showHide()
+        ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
+            contMenu.Show()
+        End If
+    End Sub
+
+    Private Sub ПоказатьСкрытьToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ПоказатьСкрытьToolStripMenuItem.Click
+        showHide()
+    End Sub
+
+    Private Sub ВыходToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ВыходToolStripMenuItem.Click
+        Application.Exit()
+    End Sub
+
+    Private Sub cmdListAdvance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdListAdvance.Click
+
+        listMenu.Show(New Drawing.Point(Windows.Forms.Control.MousePosition.X, Windows.Forms.Control.MousePosition.Y))
+
+    End Sub
+
+    Private Sub mnuSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSave.Click
+        Dim fname As String
+
+        If dlgSave.ShowDialog = DialogResult.OK Then
+            fname = dlgSave.FileName
+
+
+            SaveFile(fname)
+
+        End If
+    End Sub
+
+    Private Sub SaveFile(ByVal fpath As String)
+        On Error Resume Next
+
+        Dim fs As System.IO.StreamWriter = System.IO.File.CreateText(fpath)
+        Dim str2 As songs
+        With listDown.Items
+            For i As Integer = 0 To .Count - 1
+                str2 = listDown.Items(i)
+                ' Each line is the display text, then sep, then the value MakeLink needs. LoadFile
+                ' splits on the same sep, so both must stay in step.
+                fs.WriteLine(str2.ToString & sep & str2.GetVal)
+
+            Next
+        End With
+        fs.Close()
+
+        MsgBox("Список сохранён")
+    End Sub
+
+    Private Sub mnuLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLoad.Click
+        Dim fname As String
+
+        If dlgOpen.ShowDialog = DialogResult.OK Then
+            fname = dlgOpen.FileName
+
+            LoadFile(fname)
+
+        End If
+    End Sub
+
+    Private Sub LoadFile(ByVal fpath As String)
+        On Error Resume Next
+        Dim strdeb() As String
+
+        Dim fs As System.IO.StreamReader = System.IO.File.OpenText(fpath)
+
+        Do Until fs.EndOfStream = True
+
+            Dim Line As String = fs.ReadLine
+            strdeb = Split(Line, sep)
+            ' A line without sep has no strdeb(1). The error is ignored and that line is skipped.
+            listDown.Items.Add(New songs(strdeb(0), strdeb(1)))
+
+        Loop
+
+        MsgBox("Список загружен")
+
+    End Sub
+
+
+    Private Sub cmdUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUp.Click
+        Dim selectedItem As Object = listDown.SelectedItem
+        If Not IsNothing(selectedItem) Then
+            Dim indexOfItem As Integer = listDown.Items.IndexOf(selectedItem)
+            ' The first item cannot move up.
+            If indexOfItem <> 0 Then
+                listDown.Items.RemoveAt(indexOfItem)
+                indexOfItem -= 1
+                listDown.Items.Insert(indexOfItem, selectedItem)
+                listDown.SelectedIndex = indexOfItem
+            End If
+        End If
+    End Sub
+
+    Private Sub cmdDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDown.Click
+        Dim selectedItem As Object = listDown.SelectedItem
+        If Not IsNothing(selectedItem) Then
+            Dim indexOfItem As Integer = listDown.Items.IndexOf(selectedItem)
+            ' The last item cannot move down.
+            If indexOfItem < listDown.Items.Count - 1 Then
+                listDown.Items.RemoveAt(indexOfItem)
+                indexOfItem += 1
+                listDown.Items.Insert(indexOfItem, selectedItem)
+                listDown.SelectedIndex = indexOfItem
+            End If
+        End If
+    End Sub
+
+    Private Sub txtSearch_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSearch.KeyPress
+        ' Enter starts the search the same way the button does.
+        If e.KeyChar = Chr(13) Then
+            cmdSearch_Click(Me, EventArgs.Empty)
+        End If
+    End Sub
+
+    Private Sub txtPass_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPass.KeyPress
+        If e.KeyChar = Chr(13) Then
+            cmdEnter_Click(Me, EventArgs.Empty)
+        End If
+    End Sub
+
+    Private Sub contMnuSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles contMnuSave.Click
+        mnuSave_Click(sender, e)
+    End Sub
+
+    Private Sub contMnuLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles contMnuLoad.Click
+        mnuLoad_Click(sender, e)
+    End Sub
+
+    Private Sub lblSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblSettings.Click
+        frmSettings.Show()
+    End Sub
+
+    Private Sub contMnuSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles contMnuSettings.Click
+        frmSettings.Show()
+    End Sub
+
+    Private Sub contMnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles contMnuAbout.Click
+        frmAbout.Show()
+    End Sub
+
+    Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
+        frmAbout.Show()
+    End Sub
+End Class
