@@ -184,6 +184,7 @@ Public Class frmMain
                     dpr = 0
                     curfile = "Загрузка отменена"
                     AccessControl()
+                    tread.Close()
                     Exit Sub
                 End If
                 Dim n As Integer = tread.Read(b, total, len)

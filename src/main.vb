@@ -255,6 +255,8 @@ Module functions
         reader = New StreamReader(Response.GetResponseStream, System.Text.Encoding.GetEncoding(1251))
 
         response_str = reader.ReadToEnd()
+        ' The pages below take Response over, so this answer is closed here or its connection stays taken.
+        reader.Close()
 
 
         If InStr(response_str, "<div class=""summary"">") > 0 Then
@@ -347,6 +349,7 @@ Module functions
             If InStr(line, "Аудиозаписей не найдено.") > 0 Then
 
                 stopflag = True
+                sr.Close()
                 Exit Sub
 
             End If
