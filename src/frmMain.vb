@@ -303,9 +303,10 @@ Public Class frmMain
         '$// ---------------------------------------------------------------
         '#        #   Скрытие формы
         '/                  Скрывает форму при сворачивании проги
-        If Me.WindowState = FormWindowState.Minimized Then
+        If Me.WindowState = FormWindowState.Minimized And showf Then
             ' Minimizing sends the form to the tray. showf must follow every hide and show, or
-            ' showHide flips the wrong way.
+            ' showHide flips the wrong way. A form that showHide is showing again can still read
+            ' as minimized for a moment; it is not hidden again.
             Me.Hide()
             showf = False
         End If

@@ -1,5 +1,6 @@
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Reflection
 Imports Microsoft.Win32
 Imports Xunit
 
@@ -56,7 +57,17 @@ Module Helpers
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
-        Assert.True(done(), "timed out " & Forms.frmMain.lblCur.Text & " " & Forms.frmMain.listDown.Items.Count)
+        Assert.True(done(), "timed out")
+    End Sub
+
+    ' A click on a control that has no PerformClick, such as a link label.
+    Sub Click(ByVal target As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    End Sub
+
+    ' Calls one of frmMain's private members, as its own handlers do.
+    Sub CallFormMember(ByVal main As frmMain, ByVal name As String, ByVal ParamArray args As Object())
+        GetType(frmMain).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, args)
     End Sub
 
     ' Logs in through the stand-in as the user does.
