@@ -45,6 +45,23 @@ Public Class SiteJobsTests
     End Sub
 
     <Fact>
+    Public Sub StopEndsTheSearchBetweenPages()
+        Dim main As frmMain = StartProgram()
+        LogIn(main, "qwerty")
+        ' "Остановить" is pressed once the first page is listed; the search pumps messages
+        ' before it asks for the next page.
+        Dim stopper As New Timer With {.Interval = 50}
+        AddHandler stopper.Tick, Sub()
+                                     If main.listSearch.Items.Count >= 100 Then main.cmdStop.PerformClick()
+                                 End Sub
+        stopper.Start()
+        main.txtSearch.Text = "love"
+        main.cmdSearch.PerformClick()
+        stopper.Stop()
+        Assert.Equal(100, main.listSearch.Items.Count)
+    End Sub
+
+    <Fact>
     Public Sub SearchOptionsFilterTheList()
         Dim main As frmMain = StartProgram()
         LogIn(main, "qwerty")
@@ -94,6 +111,7 @@ Public Class SiteJobsTests
             Dim served As Byte() = New WebClient().DownloadData("http://cs" & f(1) & ".vkontakte.ru/u" & f(2) & "/audio/" & f(3).Trim("'"c) & ".mp3")
             Assert.Equal(served, File.ReadAllBytes(Path.Combine(folder, song.ToString() & ".mp3")))
         Next
+        Assert.Equal("Всё загружено", main.tray.Text)
         ' The window was hidden, so a balloon told of the last song.
         Assert.Equal("Whitney Houston - I Will Always Love You", main.tray.BalloonTipText)
         Directory.Delete(folder, True)
@@ -117,10 +135,13 @@ Public Class SiteJobsTests
             Assert.Equal(1, main.listDown.Items.Count)
             Assert.Equal("Загружается: Загрузка отменена", main.lblCur.Text)
         Next
-        ' A new start fetches it after all.
+        ' A new start fetches it after all; with pop-ups switched off no balloon tells of it.
+        Forms.frmSettings.chbPopup.Checked = True
         main.Button3.PerformClick()
+        main.Hide()
         PumpUntil(Function() main.listDown.Items.Count = 0)
         Assert.True(File.Exists(Path.Combine(folder, "Elvis Presley - Love Song 1.mp3")))
+        Assert.Equal("", main.tray.BalloonTipText)
         Directory.Delete(folder, True)
     End Sub
 
