@@ -107,12 +107,11 @@ Public Class frmMain
     Public Function nonUnicode(ByVal str As String) As String
         '$// ---------------------------------------------------------------
         '#        #   Преобразовывает  UnicodeCharacters в String
-        '/                  &#0398; -> 0398
+        '/                  &#0398; -> Ǝ
         '$ Ищем знак "&"
         If InStr(str, "&") > 0 And InStr(str, ";") > 0 Then
-            '$ Отрезаем лишнее
-            str = Mid(str, InStr(str, "&") + 2)
-            str = Mid(str, 1, InStr(str, ";") - 1)
+            '$ Заменяем коды на сами знаки
+            str = WebUtility.HtmlDecode(str)
         End If
 
         Return str
@@ -141,17 +140,22 @@ Public Class frmMain
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Reset before starting, or an earlier stop would end the new download at once.
         stopdflag = False
+        ' A download already running goes on with the queue; a second thread would fetch the
+        ' same song.
+        If trd IsNot Nothing AndAlso trd.IsAlive Then Exit Sub
         trd = New Threading.Thread(AddressOf threadTask)
         ' A background thread does not keep the process alive after Application.Exit.
         trd.IsBackground = True
         trd.Start()
-        ' The download thread always takes and removes item 0. Moving items during a download
-        ' would change which song gets removed, so reordering stays off until dpr returns to 0.
+        ' The download thread always takes item 0, so reordering stays off until dpr returns
+        ' to 0.
         cmdUp.Enabled = False
         cmdDown.Enabled = False
     End Sub
 
     Public Sub threadTask()
+        ' A failed request, read or write ends the downloads; the song stays queued.
+        On Error GoTo failed
         Do While listDown.Items.Count > 0
             Dim song2 As songs = listDown.Items(0)
 
@@ -209,19 +213,24 @@ Public Class frmMain
             fnam = Replace(fnam, "?", "")
             fnam = Replace(fnam, Chr(34), "")
 
-            Dim write As New FileStream(downloadPath & "\" & fnam & ".mp3", FileMode.OpenOrCreate, FileAccess.Write)
+            Dim write As New FileStream(downloadPath & "\" & fnam & ".mp3", FileMode.Create, FileAccess.Write)
 
             write.Write(b, 0, total)
             tread.Close()
             write.Close()
 
-            ' The finished song is always item 0, since the loop always takes item 0. Only then is
-            ' it removed, so a song that failed stays queued.
-            If listDown.Items.Count > 0 Then AccessControl2()
+            ' The finished song itself is removed, wherever it stands now, and only once it is
+            ' saved, so a song that failed stays queued.
+            If listDown.Items.Count > 0 Then AccessControl2(song2)
 
 
         Loop
         curfile = "Всё загружено."
+        dpr = 0
+        AccessControl()
+        Exit Sub
+failed:
+        curfile = "Сбой при загрузке."
         dpr = 0
         AccessControl()
     End Sub
@@ -240,7 +249,8 @@ Public Class frmMain
             Me.Invoke(x)
         Else
 
-            dbar.Maximum = dprmax
+            ' A server that sends no length gives dprmax = -1; the bytes read then stand for it.
+            dbar.Maximum = Math.Max(dprmax, dpr)
             dbar.Value = dpr
 
             lblCur.Text = "Загружается: " & curfile
@@ -248,7 +258,7 @@ Public Class frmMain
             ' again.
             If dpr > 0 Then
                 ' Percent of bytes read. Example: dprmax = 4000000 and dpr = 1000000 give 25%.
-                tray.Text = curfile & " - " & Math.Round(100 / dprmax * dpr) & "%"
+                tray.Text = curfile & " - " & Math.Round(100 / dbar.Maximum * dpr) & "%"
             Else
                 tray.Text = "Всё загружено"
                 cmdUp.Enabled = True
@@ -257,13 +267,13 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub AccessControl2()
+    Private Sub AccessControl2(ByVal song As songs)
         If Me.InvokeRequired Then
-            Dim x As New MethodInvoker(AddressOf AccessControl2)
-            Me.Invoke(x)
+            Dim x As New Action(Of songs)(AddressOf AccessControl2)
+            Me.Invoke(x, song)
         Else
             ' Runs on the UI thread through Invoke, so the list changes only on that thread.
-            listDown.Items.Remove(listDown.Items(0))
+            listDown.Items.Remove(song)
 
             ' Balloons appear only while the form is hidden and the popup option is unchecked.
             If Me.Visible = False And frmSettings.chbPopup.CheckState = CheckState.Unchecked Then
@@ -365,7 +375,11 @@ Public Class frmMain
         End With
         fs.Close()
 
-        MsgBox("Список сохранён")
+        If Err.Number = 0 Then
+            MsgBox("Список сохранён")
+        Else
+            MsgBox("Список не сохранён: " & Err.Description)
+        End If
     End Sub
 
     Private Sub mnuLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLoad.Click
@@ -385,7 +399,8 @@ Public Class frmMain
 
         Dim fs As System.IO.StreamReader = System.IO.File.OpenText(fpath)
 
-        Do Until fs.EndOfStream = True
+        ' A file that could not be opened leaves fs empty; its EndOfStream would fail at each turn.
+        Do Until fs Is Nothing OrElse fs.EndOfStream = True
 
             Dim Line As String = fs.ReadLine
             strdeb = Split(Line, sep)
@@ -393,8 +408,13 @@ Public Class frmMain
             listDown.Items.Add(New songs(strdeb(0), strdeb(1)))
 
         Loop
+        fs.Close()
 
-        MsgBox("Список загружен")
+        If fs Is Nothing Then
+            MsgBox("Список не загружен")
+        Else
+            MsgBox("Список загружен")
+        End If
 
     End Sub
 

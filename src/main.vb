@@ -44,7 +44,7 @@ Module functions
         Dim strEmail As String
 
 
-        regRootKey = Registry.LocalMachine
+        regRootKey = Registry.CurrentUser
         regSoftwareKey = regRootKey.OpenSubKey("Software", False)
         regMyAppKey = regSoftwareKey.OpenSubKey("VKAudio", False)
 
@@ -95,7 +95,7 @@ Module functions
         Dim regSoftwareKey As RegistryKey
         Dim regMyAppKey As RegistryKey
 
-        regRootKey = Registry.LocalMachine
+        regRootKey = Registry.CurrentUser
 
         regSoftwareKey = regRootKey.OpenSubKey("Software", True)
         regMyAppKey = regSoftwareKey.CreateSubKey("VKAudio")
@@ -141,7 +141,7 @@ Module functions
         Request.ContentType = "application/x-www-form-urlencoded"
         Request.AllowAutoRedirect = False
 
-        Dim parameters As String = "email=" & email & "&pass=" & pass
+        Dim parameters As String = "email=" & urlencode(email) & "&pass=" & urlencode(pass)
 
         data = System.Text.Encoding.GetEncoding(1251).GetBytes(parameters)
         Request.ContentLength = data.Length
@@ -244,7 +244,7 @@ Module functions
         Request.ContentType = "application/x-www-form-urlencoded"
         Request.AllowAutoRedirect = False
 
-        Dim parameters As String = "act=search&add=1&gid=0&q=" & key
+        Dim parameters As String = "act=search&add=1&gid=0&q=" & urlencode(key)
 
 
         data = System.Text.Encoding.GetEncoding(1251).GetBytes(parameters)
@@ -403,7 +403,7 @@ Module functions
         Dim strIncl As String
         Dim strPopup As String
 
-        regRootKey = Registry.LocalMachine
+        regRootKey = Registry.CurrentUser
         regSoftwareKey = regRootKey.OpenSubKey("Software", False)
         regMyAppKey = regSoftwareKey.OpenSubKey("VKAudio", False)
 
@@ -445,7 +445,7 @@ Module functions
         Dim regSoftwareKey As RegistryKey
         Dim regMyAppKey As RegistryKey
 
-        regRootKey = Registry.LocalMachine
+        regRootKey = Registry.CurrentUser
 
         regSoftwareKey = regRootKey.OpenSubKey("Software", True)
         regMyAppKey = regSoftwareKey.CreateSubKey("VKAudio")

@@ -99,7 +99,7 @@ Public Module Site
                 ElseIf body.Length > 0 Then
                     Summary(stream, FormValue(Win1251.GetString(body), "q"))
                 Else
-                    ResultPage(stream, Unescape(FormValue(url.Query.TrimStart("?"c), "q")), CInt(FormValue(url.Query.TrimStart("?"c), "st")))
+                    ResultPage(stream, FormValue(url.Query.TrimStart("?"c), "q"), CInt(FormValue(url.Query.TrimStart("?"c), "st")))
                 End If
             Else
                 Reply(stream, "404 Not Found", "text/html", New Byte() {}, Nothing)
@@ -110,12 +110,12 @@ Public Module Site
     Private Function FormValue(ByVal form As String, ByVal name As String) As String
         For Each pair As String In form.Split("&"c)
             Dim kv As String() = pair.Split(New Char() {"="c}, 2)
-            If kv(0) = name AndAlso kv.Length = 2 Then Return kv(1)
+            If kv(0) = name AndAlso kv.Length = 2 Then Return Unescape(kv(1))
         Next
         Return ""
     End Function
 
-    ' The program writes each windows-1251 byte of the query as %XX.
+    ' A form value as a server reads it: %XX is a windows-1251 byte, and + a space.
     Private Function Unescape(ByVal value As String) As String
         Dim bytes As New List(Of Byte)
         Dim i As Integer = 0
@@ -123,6 +123,9 @@ Public Module Site
             If value(i) = "%"c AndAlso i + 2 < value.Length Then
                 bytes.Add(Convert.ToByte(value.Substring(i + 1, 2), 16))
                 i += 3
+            ElseIf value(i) = "+"c Then
+                bytes.Add(32)
+                i += 1
             Else
                 bytes.AddRange(Win1251.GetBytes(value(i)))
                 i += 1

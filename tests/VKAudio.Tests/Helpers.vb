@@ -25,7 +25,7 @@ Module Helpers
     End Property
 
     Sub ClearRegistry()
-        Registry.LocalMachine.CreateSubKey("Software").DeleteSubKeyTree("VKAudio", False)
+        Registry.CurrentUser.CreateSubKey("Software").DeleteSubKeyTree("VKAudio", False)
     End Sub
 
     ' A new start of the program: the forms made so far are let go, and My.Forms makes the main
@@ -40,12 +40,19 @@ Module Helpers
         Return main
     End Function
 
+    ' The text of the last message box closed.
+    Public LastMessage As String
+
     ' Closes each message box as soon as it opens; MsgBox is modal and would wait for a click.
+    ' Mono's message box keeps its text in msgbox_text.
     Sub CloseMessageBoxes()
         Dim closer As New Timer With {.Interval = 100}
         AddHandler closer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If f.GetType().Name.Contains("MessageBox") Then f.Close()
+                                        If f.GetType().Name.Contains("MessageBox") Then
+                                            LastMessage = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                                            f.Close()
+                                        End If
                                     Next
                                 End Sub
         closer.Start()

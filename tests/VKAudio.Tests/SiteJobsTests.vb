@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Net
+Imports System.Net.Sockets
 Imports Xunit
 
 ' Log in, search and download, through the site's stand-in.
@@ -10,6 +11,14 @@ Public Class SiteJobsTests
         CloseMessageBoxes()
     End Sub
 
+    ' A new download folder, chosen as "Обзор..." keeps it.
+    Private Function UseNewFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "vkaudio-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        SaveSettings("path", folder)
+        Return folder
+    End Function
+
     <Fact>
     Public Sub RightPasswordShowsTheSearchPanel()
         Dim main As frmMain = StartProgram()
@@ -19,6 +28,13 @@ Public Class SiteJobsTests
         Assert.True(main.PanWindow.Visible)
         Assert.True(main.contMnuSave.Enabled)
         Assert.True(main.contMnuLoad.Enabled)
+
+        ' A password with the form's own signs in it reaches the site as typed.
+        main = StartProgram()
+        main.txtEmail.Text = "petr@example.com"
+        main.txtPass.Text = "a+b&c=d"
+        main.cmdEnter.PerformClick()
+        Assert.Equal("Вы вошли как petr@example.com", main.lblHeader.Text)
     End Sub
 
     <Fact>
@@ -79,19 +95,21 @@ Public Class SiteJobsTests
     End Sub
 
     <Fact>
-    Public Sub CyrillicQueryFindsItsSong()
+    Public Sub SearchShowsCyrillicAndCodedSigns()
         Dim main As frmMain = StartProgram()
         LogIn(main, "qwerty")
         main.txtSearch.Text = "кино"
         main.cmdSearch.PerformClick()
         Assert.Equal({"Кино - Группа крови"}, main.listSearch.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+        ' Signs that the page sends as codes (&#233;, &amp;) are shown as themselves.
+        main.txtSearch.Text = "Jay-Z"
+        main.cmdSearch.PerformClick()
+        Assert.Equal({"Beyoncé & Jay-Z - Déjà Vu"}, main.listSearch.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
     End Sub
 
     <Fact>
     Public Sub DownloadWritesEachQueuedSong()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "vkaudio-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        SaveSettings("path", folder)
+        Dim folder As String = UseNewFolder()
         Dim main As frmMain = StartProgram()
         LogIn(main, "qwerty")
         main.txtSearch.Text = "love"
@@ -101,7 +119,15 @@ Public Class SiteJobsTests
             main.cmdAdd.PerformClick()
         Next
         Dim queued As List(Of songs) = main.listDown.Items.Cast(Of songs)().ToList()
+        ' A longer file of the same name is there from before, and "Начать" is clicked twice.
+        File.WriteAllBytes(Path.Combine(folder, queued(0).ToString() & ".mp3"), New Byte(9999) {})
+        Dim thread As Reflection.FieldInfo = GetType(frmMain).GetField("trd", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         main.Button3.PerformClick()
+        Dim first As Object = thread.GetValue(main)
+        ' The first download waits for this thread to show its progress: it still runs, and no
+        ' second one fetches the same song.
+        main.Button3.PerformClick()
+        Assert.Same(first, thread.GetValue(main))
         main.Hide()
         PumpUntil(Function() main.listDown.Items.Count = 0 AndAlso main.lblCur.Text = "Загружается: Всё загружено.")
 
@@ -118,10 +144,8 @@ Public Class SiteJobsTests
     End Sub
 
     <Fact>
-    Public Sub StoppedDownloadKeepsTheSongQueued()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "vkaudio-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        SaveSettings("path", folder)
+    Public Sub StoppedOrFailedDownloadKeepsTheSongQueued()
+        Dim folder As String = UseNewFolder()
         Dim main As frmMain = StartProgram()
         LogIn(main, "qwerty")
         main.txtSearch.Text = "love"
@@ -142,6 +166,66 @@ Public Class SiteJobsTests
         PumpUntil(Function() main.listDown.Items.Count = 0)
         Assert.True(File.Exists(Path.Combine(folder, "Elvis Presley - Love Song 1.mp3")))
         Assert.Equal("", main.tray.BalloonTipText)
+
+        ' A song that its file server does not have ends the downloads, and stays queued.
+        main.listDown.Items.Add(New songs("Nobody - Nothing", "1,101,1,'missing',1"))
+        main.threadTask()
+        Assert.Equal("Загружается: Сбой при загрузке.", main.lblCur.Text)
+        Assert.Equal(1, main.listDown.Items.Count)
+        Directory.Delete(folder, True)
+    End Sub
+
+    <Fact>
+    Public Sub RemovingTheSongBeingFetchedKeepsTheNextOne()
+        Dim folder As String = UseNewFolder()
+        Dim main As frmMain = StartProgram()
+        LogIn(main, "qwerty")
+        main.txtSearch.Text = "love"
+        main.cmdSearch.PerformClick()
+        For Each index As Integer In {0, 1}
+            main.listSearch.SelectedIndex = index
+            main.cmdAdd.PerformClick()
+        Next
+        ' "Убрать из очереди" on the first song while its bytes come in.
+        AddHandler main.lblCur.TextChanged, Sub()
+                                                If main.lblCur.Text = "Загружается: Elvis Presley - Love Song 1" Then
+                                                    main.listDown.SelectedIndex = 0
+                                                    main.cmdRemove.PerformClick()
+                                                End If
+                                            End Sub
+        main.Button3.PerformClick()
+        PumpUntil(Function() main.lblCur.Text = "Загружается: Всё загружено.")
+        Assert.True(File.Exists(Path.Combine(folder, "The Beatles - Love Song 2.mp3")))
+        Assert.Equal(0, main.listDown.Items.Count)
+        Directory.Delete(folder, True)
+    End Sub
+
+    <Fact>
+    Public Sub SongOfUnknownLengthIsSaved()
+        Dim folder As String = UseNewFolder()
+        Dim main As frmMain = StartProgram()
+        ' A file server that sends no length: the file ends where it closes the connection.
+        Dim server As New TcpListener(IPAddress.Loopback, 0)
+        server.Start()
+        Dim data As Byte() = Enumerable.Repeat(CByte(7), 9000).ToArray()
+        Dim serving As Task = Task.Run(Sub()
+                                           Using client As TcpClient = server.AcceptTcpClient()
+                                               Dim stream As NetworkStream = client.GetStream()
+                                               Dim reader As New StreamReader(stream)
+                                               Do Until reader.ReadLine() = ""
+                                               Loop
+                                               Dim head As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.0 200 OK" & vbCrLf & vbCrLf)
+                                               stream.Write(head, 0, head.Length)
+                                               stream.Write(data, 0, data.Length)
+                                           End Using
+                                       End Sub)
+        WebRequest.DefaultWebProxy = New WebProxy("http://" & server.LocalEndpoint.ToString())
+        main.listDown.Items.Add(New songs("Nobody - No Length", "1,101,1,'nolength',1"))
+        main.threadTask()
+        serving.Wait()
+        server.Stop()
+        Assert.Equal(data, File.ReadAllBytes(Path.Combine(folder, "Nobody - No Length.mp3")))
+        Assert.Equal(0, main.listDown.Items.Count)
         Directory.Delete(folder, True)
     End Sub
 

@@ -11,7 +11,7 @@ Public Class WindowTests
     End Sub
 
     Private Function AppKey() As RegistryKey
-        Return Registry.LocalMachine.OpenSubKey("Software\VKAudio")
+        Return Registry.CurrentUser.OpenSubKey("Software\VKAudio")
     End Function
 
     <Fact>
@@ -96,6 +96,15 @@ Public Class WindowTests
         Dim loaded As List(Of songs) = main.listDown.Items.Cast(Of songs)().ToList()
         Assert.Equal({"Queen - Love Song 3", "Кино - Группа крови"}, loaded.Select(Function(s) s.ToString()))
         Assert.Equal({"3,103,2003,'3a7f7eff',153", "107,102,2003,'3a8c09e5',182"}, loaded.Select(Function(s) s.GetVal()))
+
+        ' The loaded list is saved over its own file again; then into a folder that is not there.
+        CallFormMember(main, "SaveFile", list)
+        Assert.Equal("Список сохранён", LastMessage)
+        CallFormMember(main, "SaveFile", Path.Combine(list & ".missing", "list.vka"))
+        Assert.StartsWith("Список не сохранён", LastMessage)
+        ' A list that cannot be opened is told of, and nothing waits on it.
+        CallFormMember(main, "LoadFile", list & ".missing")
+        Assert.Equal("Список не загружен", LastMessage)
         File.Delete(list)
     End Sub
 
