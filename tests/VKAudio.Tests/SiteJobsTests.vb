@@ -19,6 +19,17 @@ Public Class SiteJobsTests
         Return folder
     End Function
 
+    ' Logs in, searches for "love" and queues the results at the given places.
+    Private Sub QueueLoveSongs(ByVal main As frmMain, ByVal ParamArray places As Integer())
+        LogIn(main, "qwerty")
+        main.txtSearch.Text = "love"
+        main.cmdSearch.PerformClick()
+        For Each index As Integer In places
+            main.listSearch.SelectedIndex = index
+            main.cmdAdd.PerformClick()
+        Next
+    End Sub
+
     <Fact>
     Public Sub RightPasswordShowsTheSearchPanel()
         Dim main As frmMain = StartProgram()
@@ -111,13 +122,7 @@ Public Class SiteJobsTests
     Public Sub DownloadWritesEachQueuedSong()
         Dim folder As String = UseNewFolder()
         Dim main As frmMain = StartProgram()
-        LogIn(main, "qwerty")
-        main.txtSearch.Text = "love"
-        main.cmdSearch.PerformClick()
-        For Each index As Integer In {2, 105}
-            main.listSearch.SelectedIndex = index
-            main.cmdAdd.PerformClick()
-        Next
+        QueueLoveSongs(main, 2, 105)
         Dim queued As List(Of songs) = main.listDown.Items.Cast(Of songs)().ToList()
         ' A longer file of the same name is there from before, and "Начать" is clicked twice.
         File.WriteAllBytes(Path.Combine(folder, queued(0).ToString() & ".mp3"), New Byte(9999) {})
@@ -147,11 +152,7 @@ Public Class SiteJobsTests
     Public Sub StoppedOrFailedDownloadKeepsTheSongQueued()
         Dim folder As String = UseNewFolder()
         Dim main As frmMain = StartProgram()
-        LogIn(main, "qwerty")
-        main.txtSearch.Text = "love"
-        main.cmdSearch.PerformClick()
-        main.listSearch.SelectedIndex = 0
-        main.cmdAdd.PerformClick()
+        QueueLoveSongs(main, 0)
         ' Stop pressed while the song is fetched, twice: the download thread's next read sees it.
         For i As Integer = 1 To 2
             main.cmdStopp.PerformClick()
@@ -179,13 +180,7 @@ Public Class SiteJobsTests
     Public Sub RemovingTheSongBeingFetchedKeepsTheNextOne()
         Dim folder As String = UseNewFolder()
         Dim main As frmMain = StartProgram()
-        LogIn(main, "qwerty")
-        main.txtSearch.Text = "love"
-        main.cmdSearch.PerformClick()
-        For Each index As Integer In {0, 1}
-            main.listSearch.SelectedIndex = index
-            main.cmdAdd.PerformClick()
-        Next
+        QueueLoveSongs(main, 0, 1)
         ' "Убрать из очереди" on the first song while its bytes come in.
         AddHandler main.lblCur.TextChanged, Sub()
                                                 If main.lblCur.Text = "Загружается: Elvis Presley - Love Song 1" Then
