@@ -42,8 +42,8 @@ Partial Class frmMain
         Me.mnuLoad = New System.Windows.Forms.ToolStripMenuItem
         Me.lblCur = New System.Windows.Forms.Label
         Me.dbar = New System.Windows.Forms.ProgressBar
-        Me.cmdStopp = New System.Windows.Forms.Button
-        Me.Button3 = New System.Windows.Forms.Button
+        Me.cmdStopDownload = New System.Windows.Forms.Button
+        Me.cmdStartDownload = New System.Windows.Forms.Button
         Me.cmdClear = New System.Windows.Forms.Button
         Me.cmdRemove = New System.Windows.Forms.Button
         Me.listDown = New System.Windows.Forms.ListBox
@@ -77,7 +77,7 @@ Partial Class frmMain
         Me.dlgSave = New System.Windows.Forms.SaveFileDialog
         Me.dlgOpen = New System.Windows.Forms.OpenFileDialog
         Me.lblSettings = New System.Windows.Forms.Label
-        Me.Label4 = New System.Windows.Forms.Label
+        Me.lblAbout = New System.Windows.Forms.Label
         CType(Me.picHeader, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.PanMain.SuspendLayout()
         Me.PanWindow.SuspendLayout()
@@ -194,8 +194,8 @@ Partial Class frmMain
         Me.GroupBox1.Controls.Add(Me.cmdListAdvance)
         Me.GroupBox1.Controls.Add(Me.lblCur)
         Me.GroupBox1.Controls.Add(Me.dbar)
-        Me.GroupBox1.Controls.Add(Me.cmdStopp)
-        Me.GroupBox1.Controls.Add(Me.Button3)
+        Me.GroupBox1.Controls.Add(Me.cmdStopDownload)
+        Me.GroupBox1.Controls.Add(Me.cmdStartDownload)
         Me.GroupBox1.Controls.Add(Me.cmdClear)
         Me.GroupBox1.Controls.Add(Me.cmdRemove)
         Me.GroupBox1.Controls.Add(Me.listDown)
@@ -280,32 +280,32 @@ Partial Class frmMain
         Me.dbar.Size = New System.Drawing.Size(250, 10)
         Me.dbar.TabIndex = 15
         '
-        'cmdStopp
+        'cmdStopDownload
         '
-        Me.cmdStopp.BackColor = System.Drawing.Color.SteelBlue
-        Me.cmdStopp.FlatAppearance.BorderSize = 0
-        Me.cmdStopp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.cmdStopp.ForeColor = System.Drawing.Color.White
-        Me.cmdStopp.Location = New System.Drawing.Point(69, 145)
-        Me.cmdStopp.Name = "cmdStopp"
-        Me.cmdStopp.Size = New System.Drawing.Size(83, 20)
-        Me.cmdStopp.TabIndex = 14
-        Me.cmdStopp.Text = "Остановить"
-        Me.cmdStopp.UseVisualStyleBackColor = False
+        Me.cmdStopDownload.BackColor = System.Drawing.Color.SteelBlue
+        Me.cmdStopDownload.FlatAppearance.BorderSize = 0
+        Me.cmdStopDownload.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdStopDownload.ForeColor = System.Drawing.Color.White
+        Me.cmdStopDownload.Location = New System.Drawing.Point(69, 145)
+        Me.cmdStopDownload.Name = "cmdStopDownload"
+        Me.cmdStopDownload.Size = New System.Drawing.Size(83, 20)
+        Me.cmdStopDownload.TabIndex = 14
+        Me.cmdStopDownload.Text = "Остановить"
+        Me.cmdStopDownload.UseVisualStyleBackColor = False
         '
-        'Button3
+        'cmdStartDownload
         '
-        Me.Button3.BackColor = System.Drawing.Color.SteelBlue
-        Me.Button3.FlatAppearance.BorderSize = 0
-        Me.Button3.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.Button3.ForeColor = System.Drawing.Color.White
-        Me.Button3.Location = New System.Drawing.Point(9, 145)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(59, 20)
-        Me.Button3.TabIndex = 13
-        Me.Button3.Text = "Начать"
-        Me.Button3.UseVisualStyleBackColor = False
+        Me.cmdStartDownload.BackColor = System.Drawing.Color.SteelBlue
+        Me.cmdStartDownload.FlatAppearance.BorderSize = 0
+        Me.cmdStartDownload.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdStartDownload.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+        Me.cmdStartDownload.ForeColor = System.Drawing.Color.White
+        Me.cmdStartDownload.Location = New System.Drawing.Point(9, 145)
+        Me.cmdStartDownload.Name = "cmdStartDownload"
+        Me.cmdStartDownload.Size = New System.Drawing.Size(59, 20)
+        Me.cmdStartDownload.TabIndex = 13
+        Me.cmdStartDownload.Text = "Начать"
+        Me.cmdStartDownload.UseVisualStyleBackColor = False
         '
         'cmdClear
         '
@@ -607,17 +607,17 @@ Partial Class frmMain
         Me.lblSettings.TabIndex = 5
         Me.lblSettings.Text = "Настройки"
         '
-        'Label4
+        'lblAbout
         '
-        Me.Label4.AutoSize = True
-        Me.Label4.BackColor = System.Drawing.Color.FromArgb(CType(CType(247, Byte), Integer), CType(CType(247, Byte), Integer), CType(CType(247, Byte), Integer))
-        Me.Label4.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.Label4.Location = New System.Drawing.Point(351, 536)
-        Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(84, 13)
-        Me.Label4.TabIndex = 6
-        Me.Label4.Text = "О программе..."
+        Me.lblAbout.AutoSize = True
+        Me.lblAbout.BackColor = System.Drawing.Color.FromArgb(CType(CType(247, Byte), Integer), CType(CType(247, Byte), Integer), CType(CType(247, Byte), Integer))
+        Me.lblAbout.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lblAbout.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+        Me.lblAbout.Location = New System.Drawing.Point(351, 536)
+        Me.lblAbout.Name = "lblAbout"
+        Me.lblAbout.Size = New System.Drawing.Size(84, 13)
+        Me.lblAbout.TabIndex = 6
+        Me.lblAbout.Text = "О программе..."
         '
         'frmMain
         '
@@ -625,7 +625,7 @@ Partial Class frmMain
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(463, 566)
-        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.lblAbout)
         Me.Controls.Add(Me.lblSettings)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.PictureBox1)
@@ -680,8 +680,8 @@ Partial Class frmMain
     Friend WithEvents cmdAdd As System.Windows.Forms.Button
     Friend WithEvents lblShow As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents cmdStopp As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents cmdStopDownload As System.Windows.Forms.Button
+    Friend WithEvents cmdStartDownload As System.Windows.Forms.Button
     Friend WithEvents cmdClear As System.Windows.Forms.Button
     Friend WithEvents cmdRemove As System.Windows.Forms.Button
     Friend WithEvents listDown As System.Windows.Forms.ListBox
@@ -709,6 +709,6 @@ Partial Class frmMain
     Friend WithEvents lblSettings As System.Windows.Forms.Label
     Friend WithEvents contMnuSettings As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents contMnuAbout As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lblAbout As System.Windows.Forms.Label
 
 End Class

@@ -131,13 +131,13 @@ Public Class frmMain
         listDown.Items.Remove(listDown.SelectedItem)
     End Sub
 
-    Private Sub cmdStopp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStopp.Click
+    Private Sub cmdStopDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStopDownload.Click
 
         stopdflag = True
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub cmdStartDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStartDownload.Click
         ' Reset before starting, or an earlier stop would end the new download at once.
         stopdflag = False
         ' A download already running goes on with the queue; a second thread would fetch the
@@ -480,7 +480,7 @@ failed:
         frmAbout.Show()
     End Sub
 
-    Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
+    Private Sub lblAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAbout.Click
         frmAbout.Show()
     End Sub
 End Class

@@ -127,11 +127,11 @@ Public Class SiteJobsTests
         ' A longer file of the same name is there from before, and "Начать" is clicked twice.
         File.WriteAllBytes(Path.Combine(folder, queued(0).ToString() & ".mp3"), New Byte(9999) {})
         Dim thread As Reflection.FieldInfo = GetType(frmMain).GetField("trd", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        main.Button3.PerformClick()
+        main.cmdStartDownload.PerformClick()
         Dim first As Object = thread.GetValue(main)
         ' The first download waits for this thread to show its progress: it still runs, and no
         ' second one fetches the same song.
-        main.Button3.PerformClick()
+        main.cmdStartDownload.PerformClick()
         Assert.Same(first, thread.GetValue(main))
         main.Hide()
         PumpUntil(Function() main.listDown.Items.Count = 0 AndAlso main.lblCur.Text = "Загружается: Всё загружено.")
@@ -155,14 +155,14 @@ Public Class SiteJobsTests
         QueueLoveSongs(main, 0)
         ' Stop pressed while the song is fetched, twice: the download thread's next read sees it.
         For i As Integer = 1 To 2
-            main.cmdStopp.PerformClick()
+            main.cmdStopDownload.PerformClick()
             main.threadTask()
             Assert.Equal(1, main.listDown.Items.Count)
             Assert.Equal("Загружается: Загрузка отменена", main.lblCur.Text)
         Next
         ' A new start fetches it after all; with pop-ups switched off no balloon tells of it.
         Forms.frmSettings.chbPopup.Checked = True
-        main.Button3.PerformClick()
+        main.cmdStartDownload.PerformClick()
         main.Hide()
         PumpUntil(Function() main.listDown.Items.Count = 0)
         Assert.True(File.Exists(Path.Combine(folder, "Elvis Presley - Love Song 1.mp3")))
@@ -188,7 +188,7 @@ Public Class SiteJobsTests
                                                     main.cmdRemove.PerformClick()
                                                 End If
                                             End Sub
-        main.Button3.PerformClick()
+        main.cmdStartDownload.PerformClick()
         PumpUntil(Function() main.lblCur.Text = "Загружается: Всё загружено.")
         Assert.True(File.Exists(Path.Combine(folder, "The Beatles - Love Song 2.mp3")))
         Assert.Equal(0, main.listDown.Items.Count)

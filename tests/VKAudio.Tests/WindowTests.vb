@@ -136,7 +136,7 @@ Public Class WindowTests
     <Fact>
     Public Sub AboutOpensAndCloses()
         Dim main As frmMain = StartProgram()
-        Click(main.Label4)
+        Click(main.lblAbout)
         Assert.True(Forms.frmAbout.Visible)
         Forms.frmAbout.cmdAboutClose.PerformClick()
         Assert.False(Forms.frmAbout.Visible)
