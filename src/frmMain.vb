@@ -13,7 +13,7 @@ Public Class frmMain
     ''' </summary>
     Dim trd As Threading.Thread
     ''' <summary>
-    ''' Written by the download thread and read by AccessControl on the UI thread.
+    ''' Written by the download thread and read by ShowProgress on the UI thread.
     ''' </summary>
     Public dpr, dprmax As Integer
     Public curfile As String
@@ -187,7 +187,7 @@ Public Class frmMain
                 If stopdflag = True Then
                     dpr = 0
                     curfile = "Загрузка отменена"
-                    AccessControl()
+                    ShowProgress()
                     tread.Close()
                     Exit Sub
                 End If
@@ -198,7 +198,7 @@ Public Class frmMain
                 total += n
                 len -= n
                 dpr = total
-                AccessControl()
+                ShowProgress()
             End While
 
             Dim fnam As String = song2.ToString
@@ -221,18 +221,18 @@ Public Class frmMain
 
             ' The finished song itself is removed, wherever it stands now, and only once it is
             ' saved, so a song that failed stays queued.
-            If listDown.Items.Count > 0 Then AccessControl2(song2)
+            If listDown.Items.Count > 0 Then RemoveFinishedSong(song2)
 
 
         Loop
         curfile = "Всё загружено."
         dpr = 0
-        AccessControl()
+        ShowProgress()
         Exit Sub
 failed:
         curfile = "Сбой при загрузке."
         dpr = 0
-        AccessControl()
+        ShowProgress()
     End Sub
 
     Private Function MakeLink(ByVal str As String) As String
@@ -243,9 +243,9 @@ failed:
         Return "http://cs" & strr(1) & ".vkontakte.ru/u" & strr(2) & "/audio/" & strr(3) & ".mp3"
     End Function
 
-    Private Sub AccessControl()
+    Private Sub ShowProgress()
         If Me.InvokeRequired Then
-            Dim x As New MethodInvoker(AddressOf AccessControl)
+            Dim x As New MethodInvoker(AddressOf ShowProgress)
             Me.Invoke(x)
         Else
 
@@ -267,9 +267,9 @@ failed:
         End If
     End Sub
 
-    Private Sub AccessControl2(ByVal song As songs)
+    Private Sub RemoveFinishedSong(ByVal song As songs)
         If Me.InvokeRequired Then
-            Dim x As New Action(Of songs)(AddressOf AccessControl2)
+            Dim x As New Action(Of songs)(AddressOf RemoveFinishedSong)
             Me.Invoke(x, song)
         Else
             ' Runs on the UI thread through Invoke, so the list changes only on that thread.
