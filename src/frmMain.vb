@@ -157,28 +157,26 @@ Public Class frmMain
         ' A failed request, read or write ends the downloads; the song stays queued.
         On Error GoTo failed
         Do While listDown.Items.Count > 0
-            Dim song2 As songs = listDown.Items(0)
+            Dim song As songs = listDown.Items(0)
 
             Dim len As Integer
-            Dim read As Integer
             Dim total As Integer
-            Dim str As String = ""
+            Dim link As String = MakeLink(song.GetVal)
 
-            str = MakeLink(song2.GetVal)
-            curfile = song2.ToString
-            Dim tread As System.IO.Stream
+            curfile = song.ToString
+            Dim stream As System.IO.Stream
 
-            Dim uri As HttpWebRequest = WebRequest.Create(str)
+            Dim request As HttpWebRequest = WebRequest.Create(link)
 
-            Dim uresp As HttpWebResponse = uri.GetResponse
+            Dim response As HttpWebResponse = request.GetResponse
 
-            tread = uresp.GetResponseStream
-            dprmax = uresp.ContentLength
+            stream = response.GetResponseStream
+            dprmax = response.ContentLength
             ' The whole file is held in this buffer before anything is written. Reading stops when
-            ' the stream ends or the buffer is full, so at most b.Length bytes are saved.
-            Dim b(15000000) As Byte
+            ' the stream ends or the buffer is full, so at most buffer.Length bytes are saved.
+            Dim buffer(15000000) As Byte
 
-            len = b.Length
+            len = buffer.Length
             total = 0
 
             While len > 0
@@ -188,10 +186,10 @@ Public Class frmMain
                     dpr = 0
                     curfile = "Загрузка отменена"
                     ShowProgress()
-                    tread.Close()
+                    stream.Close()
                     Exit Sub
                 End If
-                Dim n As Integer = tread.Read(b, total, len)
+                Dim n As Integer = stream.Read(buffer, total, len)
                 If n = 0 Then
                     Exit While
                 End If
@@ -201,7 +199,7 @@ Public Class frmMain
                 ShowProgress()
             End While
 
-            Dim fnam As String = song2.ToString
+            Dim fnam As String = song.ToString
 
             fnam = Replace(fnam, "/", "")
             fnam = Replace(fnam, "\", "")
@@ -211,17 +209,17 @@ Public Class frmMain
             fnam = Replace(fnam, ":", "")
             fnam = Replace(fnam, "*", "")
             fnam = Replace(fnam, "?", "")
-            fnam = Replace(fnam, Chr(34), "")
+            fnam = Replace(fnam, ControlChars.Quote, "")
 
-            Dim write As New FileStream(downloadPath & "\" & fnam & ".mp3", FileMode.Create, FileAccess.Write)
+            Dim output As New FileStream(downloadPath & "\" & fnam & ".mp3", FileMode.Create, FileAccess.Write)
 
-            write.Write(b, 0, total)
-            tread.Close()
-            write.Close()
+            output.Write(buffer, 0, total)
+            stream.Close()
+            output.Close()
 
             ' The finished song itself is removed, wherever it stands now, and only once it is
             ' saved, so a song that failed stays queued.
-            If listDown.Items.Count > 0 Then RemoveFinishedSong(song2)
+            If listDown.Items.Count > 0 Then RemoveFinishedSong(song)
 
 
         Loop
@@ -236,11 +234,10 @@ failed:
     End Sub
 
     Private Function MakeLink(ByVal str As String) As String
-        Dim strr(5) As String
-        strr = Split(str, ",")
-        strr(3) = Replace(strr(3), "'", "")
+        Dim parts() As String = Split(str, ",")
+        parts(3) = Replace(parts(3), "'", "")
 
-        Return "http://cs" & strr(1) & ".vkontakte.ru/u" & strr(2) & "/audio/" & strr(3) & ".mp3"
+        Return "http://cs" & parts(1) & ".vkontakte.ru/u" & parts(2) & "/audio/" & parts(3) & ".mp3"
     End Function
 
     Private Sub ShowProgress()
@@ -363,13 +360,13 @@ failed:
         On Error Resume Next
 
         Dim fs As System.IO.StreamWriter = System.IO.File.CreateText(fpath)
-        Dim str2 As songs
+        Dim song As songs
         With listDown.Items
             For i As Integer = 0 To .Count - 1
-                str2 = listDown.Items(i)
+                song = listDown.Items(i)
                 ' Each line is the display text, then sep, then the value MakeLink needs. LoadFile
                 ' splits on the same sep, so both must stay in step.
-                fs.WriteLine(str2.ToString & sep & str2.GetVal)
+                fs.WriteLine(song.ToString & sep & song.GetVal)
 
             Next
         End With
@@ -395,7 +392,7 @@ failed:
 
     Private Sub LoadFile(ByVal fpath As String)
         On Error Resume Next
-        Dim strdeb() As String
+        Dim fields() As String
 
         Dim fs As System.IO.StreamReader = System.IO.File.OpenText(fpath)
 
@@ -403,9 +400,9 @@ failed:
         Do Until fs Is Nothing OrElse fs.EndOfStream = True
 
             Dim Line As String = fs.ReadLine
-            strdeb = Split(Line, sep)
-            ' A line without sep has no strdeb(1). The error is ignored and that line is skipped.
-            listDown.Items.Add(New songs(strdeb(0), strdeb(1)))
+            fields = Split(Line, sep)
+            ' A line without sep has no fields(1). The error is ignored and that line is skipped.
+            listDown.Items.Add(New songs(fields(0), fields(1)))
 
         Loop
         fs.Close()
@@ -449,13 +446,13 @@ failed:
 
     Private Sub txtSearch_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSearch.KeyPress
         ' Enter starts the search the same way the button does.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             cmdSearch_Click(Me, EventArgs.Empty)
         End If
     End Sub
 
     Private Sub txtPass_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPass.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             cmdEnter_Click(Me, EventArgs.Empty)
         End If
     End Sub
