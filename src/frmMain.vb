@@ -71,7 +71,7 @@ Public Class frmMain
         '#        # Добавляет в список очередь на загрузку по найденным данным.
         '/                  Удаляет лишние символы
         On Error Resume Next
-        Dim str, checkstr As String
+        Dim checkstr As String
         Dim flag As Boolean = True
 
         checkstr = nonUnicode(StringFunctions.RemoveHTMLTags(perf)) & " - " & nonUnicode(StringFunctions.RemoveHTMLTags(title))

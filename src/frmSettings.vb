@@ -1,6 +1,3 @@
-Imports Microsoft.Win32
-
-
 Public Class frmSettings
 
     Private Sub cmdSetCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSetCancel.Click

@@ -121,7 +121,6 @@ Module functions
 
         Dim data As Byte()
         Dim sCookie As String = ""
-        Dim response_str As String
         Dim arrCookies As String
 
         frmMain.lblHeader.Text = "Запрос послан. Ожидаем ответ..."
@@ -160,8 +159,6 @@ Module functions
         If arrCookies <> "" Then
 
             If InStr(arrCookies, Replace(email, "@", "%40")) > 0 Then
-
-                response_str = arrCookies
 
                 If InStr(arrCookies, "remixchk=") > 0 Then
                     remixchk = Mid(arrCookies, InStr(arrCookies, "remixchk=") + 9)
