@@ -221,9 +221,9 @@ Module functions
         Dim reader As StreamReader
         Dim response_str As String
 
-        Dim SearchStart As Integer
+        Dim resultCount As Integer
         Dim summar As String
-        Dim limit() As String
+        Dim summaryWords() As String
         Dim i As Integer
         Dim tmpstr As String
 
@@ -262,10 +262,10 @@ Module functions
 
             summar = Mid(response_str, InStr(response_str, "<div class=""summary"">") + 21, InStr(response_str, "</div") - (InStr(response_str, "<div class=""summary"">") + 21))
 
-            limit = Split(summar, " ")
-            SearchStart = Val(limit(1))
+            summaryWords = Split(summar, " ")
+            resultCount = Val(summaryWords(1))
 
-            For i = 0 To SearchStart Step 100
+            For i = 0 To resultCount Step 100
 
                 Application.DoEvents()
 
@@ -274,7 +274,7 @@ Module functions
                 End If
 
                 tmpstr = "/audiosearch.php?act=search&q=" & key & "&add=1&st=" & i
-                opensurl(tmpstr, key, i, SearchStart)
+                opensurl(tmpstr, key, i, resultCount)
             Next
 
 
